@@ -19,8 +19,8 @@ Public Class main
             mode = "cartella"
 
             password.Show()
-            Me.Hide()
             ShowInTaskbar = False
+            Me.Hide()
 
         Catch ex As Exception
 
@@ -38,8 +38,8 @@ Public Class main
         mode = "chiavetta"
 
         password.Show()
-        Me.Hide()
         ShowInTaskbar = False
+        Me.Hide()
 
     End Sub
 
