@@ -44,11 +44,15 @@ Public Class UsbExtractorTests
                      End Sub)
     End Sub
 
-    <Fact>
-    Public Sub WrongPasswordKeepsTheProtectedFile()
+    ''' <summary>A wrong password, or a folder in Deprotected where the archive holds a file, fails.</summary>
+    <Theory>
+    <InlineData("wrong", "")>
+    <InlineData("sample", "notes/list.txt")>
+    Public Sub FailedDeprotectionKeepsTheProtectedFile(ByVal typed As String, ByVal inTheWay As String)
         RunInScratch(Sub(scratch)
                          ProtectedFile.Write("safe.bsrs", "sample")
-                         Assert.StartsWith("Error during the folder deprotection. Details: ", Deprotect(ChooseThisUsbStorage(), "wrong"))
+                         Directory.CreateDirectory(Path.Combine("Deprotected", inTheWay))
+                         Assert.StartsWith("Error during the folder deprotection. Details: ", Deprotect(ChooseThisUsbStorage(), typed))
                          Assert.True(File.Exists("safe.bsrs"))
                      End Sub)
     End Sub

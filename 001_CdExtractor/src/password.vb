@@ -43,6 +43,7 @@ Public Class password
             MsgBox("Error during the folder deprotection. Details: " & ex.Message, MsgBoxStyle.Exclamation)
             Exit Sub
         Finally
+            If System.IO.File.Exists(cfilename) Then FileSystem.Kill(cfilename)
         End Try
 
 

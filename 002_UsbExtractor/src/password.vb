@@ -49,8 +49,8 @@ Public Class password
                 _crypto?.Dispose()
 
                 a = New FastZip
-                Kill("safe.bsrs")
                 a.ExtractZip(cfilename, [where], "")
+                Kill("safe.bsrs")
                 Kill(cfilename)
                 MsgBox("The storage has been deprotected.", MsgBoxStyle.Information)
 
@@ -64,8 +64,8 @@ Public Class password
                 _crypto?.Dispose()
 
                 a = New FastZip
-                Kill("safe.bsrs")
                 a.ExtractZip(cfilename, [where], "")
+                Kill("safe.bsrs")
                 Kill(cfilename)
                 MsgBox("The storage has been deprotected.", MsgBoxStyle.Information)
 
@@ -73,15 +73,20 @@ Public Class password
 
             End If
         Catch ee As Exception
-            ' The error is shown and then swallowed, so RunWorkerCompleted still opens where and
-            ' exits the application.
+            ' The error is shown and success stays False, so RunWorkerCompleted lets the user try again.
             MsgBox("Error during the folder deprotection. Details: " & ee.Message, MsgBoxStyle.Exclamation)
         Finally
-
+            If File.Exists(cfilename) Then Kill(cfilename)
         End Try
     End Sub
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As System.Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
+        If Not success Then
+            btnok.Enabled = True
+            XpTextBox1.Enabled = True
+            btnstop.Visible = False
+            Return
+        End If
         Process.Start([where])
         Application.Exit()
     End Sub
