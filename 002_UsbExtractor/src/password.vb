@@ -15,7 +15,7 @@ Public Class password
     Dim cfilename As String = Path.GetTempPath() & Path.GetFileNameWithoutExtension(Path.GetRandomFileName()) & ".zip"
     Dim success As Boolean = False
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnok.Click
+    Private Sub btnok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnok.Click
 
         pass = XpTextBox1.Text
 
@@ -38,7 +38,7 @@ Public Class password
         Try
             If mode = "chiavetta" Then
 
-                Dim a As FastZip
+                Dim fastZip As FastZip
 
 
                 Directory.CreateDirectory("Deprotected")
@@ -48,8 +48,8 @@ Public Class password
                 _crypto.DecryptFile("safe.bsrs", cfilename, pass)
                 _crypto?.Dispose()
 
-                a = New FastZip
-                a.ExtractZip(cfilename, [where], "")
+                fastZip = New FastZip
+                fastZip.ExtractZip(cfilename, [where], "")
                 Kill("safe.bsrs")
                 Kill(cfilename)
                 MsgBox("The storage has been deprotected.", MsgBoxStyle.Information)
@@ -58,13 +58,13 @@ Public Class password
 
             Else
 
-                Dim a As FastZip
+                Dim fastZip As FastZip
                 _crypto = New Crypto
                 _crypto.DecryptFile("safe.bsrs", cfilename, pass)
                 _crypto?.Dispose()
 
-                a = New FastZip
-                a.ExtractZip(cfilename, [where], "")
+                fastZip = New FastZip
+                fastZip.ExtractZip(cfilename, [where], "")
                 Kill("safe.bsrs")
                 Kill(cfilename)
                 MsgBox("The storage has been deprotected.", MsgBoxStyle.Information)
