@@ -76,8 +76,7 @@ Public Class password
     End Sub
 
     Private Sub btnstop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnstop.Click
-        Dim stopz As Integer = MsgBox("Do you really want to stop this operation?", MsgBoxStyle.OkCancel + MsgBoxStyle.Critical)
-        If stopz = MsgBoxResult.Ok Then
+        If MsgBox("Do you really want to stop this operation?", MsgBoxStyle.OkCancel + MsgBoxStyle.Critical) = MsgBoxResult.Ok Then
             Application.ExitThread()
         End If
 

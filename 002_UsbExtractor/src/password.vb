@@ -92,9 +92,7 @@ Public Class password
     End Sub
 
     Private Sub btnstop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnstop.Click
-        Dim x As Integer
-        x = MsgBox("Do you really want to stop this operation? You could loose some files if you stop this task.", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical)
-        If x = MsgBoxResult.Ok Then
+        If MsgBox("Do you really want to stop this operation? You could loose some files if you stop this task.", MsgBoxStyle.OkCancel Or MsgBoxStyle.Critical) = MsgBoxResult.Ok Then
             Application.ExitThread()
         End If
     End Sub
